@@ -1,0 +1,31 @@
+-- SPrint05 的資料表：每個資料表只含程式 SQL 用到的欄位（SQL Server 語法）。
+CREATE TABLE CompanyAccount (Tsn INT IDENTITY(1,1) NOT NULL, CompanyNo NVARCHAR(20), CompanyName NVARCHAR(100));
+CREATE TABLE SystemSet (Tsn INT IDENTITY(1,1) NOT NULL, SectionName NVARCHAR(50), SetName NVARCHAR(50), FValue NVARCHAR(255), Description NVARCHAR(255));
+CREATE TABLE SystemOptionSet (KeyName NVARCHAR(50), FValue NVARCHAR(255), LongValue NVARCHAR(MAX));
+CREATE TABLE 系統選項設定 (名稱 NVARCHAR(50), 值 NVARCHAR(255), 備用 NVARCHAR(MAX));
+CREATE TABLE D056_PersonalSet (Tsn INT IDENTITY(1,1) NOT NULL, UserName NVARCHAR(50), SectionName NVARCHAR(50), ItemName NVARCHAR(50), Pvalue NVARCHAR(255));
+CREATE TABLE D001_Jurisdiction_Details (UserName NVARCHAR(50), ItemName NVARCHAR(50), iRead INT, iAddNew INT, iWrite INT, iDelete INT, iPrint INT, Approbation INT);
+CREATE TABLE D005_ProductManager (ProductNo NVARCHAR(30), ProductName NVARCHAR(100), MaterialCode NVARCHAR(30));
+CREATE TABLE D006_ProductStock_Details (ProductNo NVARCHAR(30));
+CREATE TABLE D007_MaterialManagement (MaterialNo NVARCHAR(30), InitialQuantity DECIMAL(18,2));
+CREATE TABLE D008_MaterialStock_Details (MaterialNo NVARCHAR(30));
+CREATE TABLE D041_Customer_MAIN (EL120 NVARCHAR(20), EL121 NVARCHAR(100));
+CREATE TABLE CustomerInvoice (CustomerID NVARCHAR(20), InvoiceAttribName NVARCHAR(50), InvoiceName NVARCHAR(100), InvoiceNo NVARCHAR(20), InvoiceAddress NVARCHAR(200));
+CREATE TABLE D042_Factory_Main (FacID NVARCHAR(20), EL112 NVARCHAR(100), EL110 NVARCHAR(20), BusinessTerms NVARCHAR(100), 廠商狀況 NVARCHAR(20),
+  ContactPerson NVARCHAR(50), EL1113 NVARCHAR(30), MobilePhone NVARCHAR(30), EL1114 NVARCHAR(30), EL1111 NVARCHAR(200), EL1110 NVARCHAR(50),
+  Extension NVARCHAR(10), Telephone NVARCHAR(30), CellPhone NVARCHAR(30),
+  BeforePrint INT, MountPaper INT, Cutting INT, Pest INT, Binding INT);
+CREATE TABLE D043_Personnel_Main (EL17A2 NVARCHAR(50), EL17A13 NVARCHAR(20), Department NVARCHAR(50), 跨部門 NVARCHAR(50));
+CREATE TABLE 工單明細 (印件編號 INT, 類別 NVARCHAR(20), 加工項目 NVARCHAR(50), FactoryMachine NVARCHAR(50), 日期 DATETIME, 版號 NVARCHAR(30), 版別 INT);
+CREATE TABLE ENLY_1 (A0 INT, A6 NVARCHAR(30), 料號 NVARCHAR(30));
+CREATE TABLE D062_MachineManagement (PrintPressName NVARCHAR(50), ItemType NVARCHAR(20));
+CREATE TABLE BankAccount (BKACC0 NVARCHAR(30), BKACC2 NVARCHAR(50), BKACC3 NVARCHAR(30), BKACC4 NVARCHAR(20), BKACC10 NVARCHAR(20), CompanyNo NVARCHAR(20));
+CREATE TABLE D014_SalesInvoice_Main (InvoiceNo NVARCHAR(10));
+CREATE TABLE D030_InvoiceBook (InvoiceBookMonth NVARCHAR(20), InClose INT);
+CREATE TABLE D147_ChangeDate (FunctionName NVARCHAR(50), IdNumber NVARCHAR(30), Operating NVARCHAR(20), Description NVARCHAR(MAX), UserName NVARCHAR(50), Computer NVARCHAR(50), ChangeDate DATETIME);
+CREATE TABLE D001_AccountingSubject (AccountCode NVARCHAR(20), AccountTitle NVARCHAR(50), LendingType INT, ControlSubject INT);
+CREATE TABLE D002_MateAccount (Pname NVARCHAR(50), MateAccount NVARCHAR(20));
+CREATE TABLE D004_Subpoena_Main (SubpoenaNo NVARCHAR(20), SubpoenaDate INT, CompanyNo NVARCHAR(20), InsAndOutAcc INT);
+CREATE TABLE D004_Subpoena_Details (SubpoenaNo NVARCHAR(20), SubjectCode NVARCHAR(20), Borrow NVARCHAR(2), Amount DECIMAL(18,2));
+CREATE TABLE D008_OpeningBalance (SubjectCode NVARCHAR(20), CompanyNo NVARCHAR(20), FiscalYear INT, Borrow NVARCHAR(2), OpeningBalance DECIMAL(18,2));
+CREATE TABLE D021_InitialTransfersknot (Year INT, CompanyNo NVARCHAR(20), InsAndOutAcc INT, SubjectNo NVARCHAR(20), Amount DECIMAL(18,2));
