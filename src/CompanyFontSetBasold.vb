@@ -64,10 +64,10 @@ Module CompanyFontSetBasold
                 Else
                     .FontStrikethru = True
                 End If
+                .FontStyle = 0
                 If .FontBold = True Then
-                    ' Adds to the FontStyle FON already holds, using the System.Drawing.FontStyle
-                    ' values Bold 1, Italic 2 and Strikeout 8. It matches the flags only when
-                    ' FontStyle starts at 0; bold plus italic then gives 3.
+                    ' Adds up the System.Drawing.FontStyle values Bold 1, Italic 2 and Strikeout 8
+                    ' from 0, so a second read gives the same style; bold plus italic gives 3.
                     .FontStyle = .FontStyle + 1
                 End If
                 If .FontItalic = True Then

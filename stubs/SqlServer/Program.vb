@@ -37,6 +37,7 @@ Class Session
 
     Sub New(ByVal client As TcpClient, ByVal file As String)
         Me.Client = client
+        client.NoDelay = True
         Stream = client.GetStream()
         Db = New SqliteConnection("Data Source=" & file)
     End Sub
