@@ -156,7 +156,7 @@ Module 公用程序
         Else
             SqlState = ""
         End If
-        Dim SelState As String = "Select DISTINCT EL17A2 From  D043_Personnel_Main  Where (el17a13 is null or el17a13 = '' )"
+        Dim SelState As String = "Select DISTINCT EL17A2 From  D043_Personnel_Main  Where (el17a13 is null or el17a13 = '' )" & SqlState
         Dim DB2 As Object = Nothing
         Dim TEM As Object = Nothing
         TEM = ModSPrint04.SA000_設定連線(SelState, DB2)
