@@ -1,5 +1,5 @@
-' The T-SQL that SPrint05's SQL and src/Schema.sql use, put into SQLite's dialect. Quoted literals
-' are left as they are; only the text between them is rewritten.
+' Part of the SQL Server stand-in: the T-SQL that SPrint05's SQL and src/Schema.sql use, put into
+' SQLite's dialect. Quoted literals are left as they are; only the text between them is rewritten.
 Module Translator
     Private Const Options As RegexOptions = RegexOptions.IgnoreCase
 
