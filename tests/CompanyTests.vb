@@ -145,8 +145,9 @@ Public Class SettingTests
         UserName = "王小明"
         Assert.True(GetUserAdmission("報價單", "", "讀", False))
         Assert.True(GetUserAdmission("", "報價單", "iEdit", False))
-        Assert.False(GetUserAdmission("出貨單", "", "讀", False))
         Dim allowed = True
+        Assert.Empty(Shown(Sub() allowed = GetUserAdmission("出貨單", "", "讀", False)))
+        Assert.False(allowed)
         Assert.Equal({"抱歉! 您的權限不足以執行此功能，請向您的系統管理員諮詢。" & vbCrLf & "權限項目: 報價單"},
                      Shown(Sub() allowed = GetUserAdmission("報價單", "", "iDelete", True)))
         Assert.False(allowed)

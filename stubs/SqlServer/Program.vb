@@ -64,7 +64,8 @@ Class Session
                 End Select
                 Send()
             Loop
-        Catch ex As IOException
+        Catch ex As Exception
+            Console.Error.WriteLine(ex.Message)
         Finally
             EndTransaction()
             Db.Dispose()
@@ -324,7 +325,7 @@ Class Session
                     End If
                 End Using
             End Using
-        Catch ex As SqliteException
+        Catch ex As Exception
             WriteError(ex.Message)
             Done(If(rpc, &HFE, &HFD), 2, 0, 0)
         End Try
