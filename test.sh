@@ -12,6 +12,6 @@ source stubs/SqlServer/start.sh
 runner=$(dotnet msbuild tests/SPrint05.Tests.vbproj -getProperty:Pkgxunit_runner_console)/tools/net48/xunit.console.exe
 log="$data/tests.log"
 status=0
-xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Release/net48/SPrint05.Tests.dll -parallel none ${XUNIT_ARGS:-} | tee "$log" || status=$?
+xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Release/net48/SPrint05.Tests.dll -parallel none | tee "$log" || status=$?
 awk -F'[:,] *' '/Total:/ { print $2 - $4 - $6 - $8 " passed, " $4 + $6 " failed, " $8 " skipped" }' "$log"
 exit $status

@@ -71,10 +71,8 @@ Public Class Range
     Public Property Value As Object
     Public ReadOnly Property Interior As New Interior
     Public ReadOnly Property Font As New Font
-    Public Property Border As XlLineStyle
 
     Public Sub BorderAround(ByVal LineStyle As XlLineStyle)
-        Border = LineStyle
     End Sub
 End Class
 

@@ -211,12 +211,11 @@ Class Session
     Private Shared Function ReadValue(ByVal reader As BinaryReader) As Object
         Dim type = reader.ReadByte()
         Select Case type
-            Case &HE7, &HEF ' NVARCHAR, NCHAR
-                Dim maxLength = reader.ReadUInt16()
-                reader.ReadBytes(5)
-                Dim data = If(maxLength = &HFFFF, ReadPlp(reader), ReadUShortLength(reader))
-                If data Is Nothing Then Return DBNull.Value
-                Return Encoding.Unicode.GetString(data)
+            Case &HE7 ' NVARCHAR
+                reader.ReadBytes(2 + 5)
+                Dim length = reader.ReadUInt16()
+                If length = &HFFFF Then Return DBNull.Value
+                Return Encoding.Unicode.GetString(reader.ReadBytes(length))
             Case &H6A, &H6C ' DECIMALN, NUMERICN
                 reader.ReadBytes(2)
                 Dim scale = reader.ReadByte()
@@ -226,42 +225,21 @@ Class Session
                 Dim magnitude As New Numerics.BigInteger(reader.ReadBytes(length - 1).Concat({CByte(0)}).ToArray())
                 Dim value = CDbl(magnitude) / Math.Pow(10, scale)
                 Return If(positive, value, -value)
-            Case &H26, &H68, &H6D, &H6F ' INTN, BITN, FLTN, DATETIMN
+            Case &H26, &H6F ' INTN, DATETIMN
                 reader.ReadByte()
                 Dim length = reader.ReadByte()
                 If length = 0 Then Return DBNull.Value
                 Dim data = reader.ReadBytes(length)
-                Select Case type
-                    Case &H68 : Return CLng(data(0))
-                    Case &H6D : Return If(length = 4, CDbl(BitConverter.ToSingle(data, 0)), BitConverter.ToDouble(data, 0))
-                    Case &H6F
-                        Return New Date(1900, 1, 1).AddDays(BitConverter.ToInt32(data, 0)).AddMilliseconds(BitConverter.ToUInt32(data, 4) * 10 / 3.0)
-                    Case Else
-                        Select Case length
-                            Case 1 : Return CLng(data(0))
-                            Case 2 : Return CLng(BitConverter.ToInt16(data, 0))
-                            Case 4 : Return CLng(BitConverter.ToInt32(data, 0))
-                            Case Else : Return BitConverter.ToInt64(data, 0)
-                        End Select
+                If type = &H6F Then Return New Date(1900, 1, 1).AddDays(BitConverter.ToInt32(data, 0)).AddMilliseconds(BitConverter.ToUInt32(data, 4) * 10 / 3.0)
+                Select Case length
+                    Case 1 : Return CLng(data(0))
+                    Case 2 : Return CLng(BitConverter.ToInt16(data, 0))
+                    Case 4 : Return CLng(BitConverter.ToInt32(data, 0))
+                    Case Else : Return BitConverter.ToInt64(data, 0)
                 End Select
             Case Else
                 Throw New NotSupportedException("TDS type 0x" & type.ToString("X2"))
         End Select
-    End Function
-
-    Private Shared Function ReadUShortLength(ByVal reader As BinaryReader) As Byte()
-        Dim length = reader.ReadUInt16()
-        Return If(length = &HFFFF, Nothing, reader.ReadBytes(length))
-    End Function
-
-    Private Shared Function ReadPlp(ByVal reader As BinaryReader) As Byte()
-        If reader.ReadUInt64() = ULong.MaxValue Then Return Nothing
-        Dim data As New MemoryStream
-        Do
-            Dim chunk = reader.ReadUInt32()
-            If chunk = 0 Then Return data.ToArray()
-            data.Write(reader.ReadBytes(CInt(chunk)), 0, CInt(chunk))
-        Loop
     End Function
 
     ' Begin, commit and rollback of a SqlTransaction, each told back by ENVCHANGE 8, 9 or 10.
@@ -345,7 +323,7 @@ Class Session
             ElseIf values.Count > 0 AndAlso values.All(Function(v) TypeOf v Is Long OrElse TypeOf v Is Double) Then
                 kinds(i) = "f"c
             Else
-                kinds(i) = If(values.Any(Function(v) Convert.ToString(v, Globalization.CultureInfo.InvariantCulture).Length > 4000), "m"c, "s"c)
+                kinds(i) = "s"c
             End If
             Output.Write(0) ' UserType
             Output.Write(CUShort(1)) ' nullable
@@ -354,7 +332,7 @@ Class Session
                 Case "f"c : Output.Write(New Byte() {&H6D, 8})
                 Case Else
                     Output.Write(CByte(&HE7))
-                    Output.Write(If(kinds(i) = "m"c, UShort.MaxValue, CUShort(8000)))
+                    Output.Write(CUShort(8000))
                     Output.Write(Collation)
             End Select
             Output.Write(BVarChar(reader.GetName(i)))
@@ -364,11 +342,7 @@ Class Session
             For i = 0 To count - 1
                 Dim value = row(i)
                 If IsDBNull(value) Then
-                    Select Case kinds(i)
-                        Case "s"c : Output.Write(UShort.MaxValue)
-                        Case "m"c : Output.Write(ULong.MaxValue)
-                        Case Else : Output.Write(CByte(0))
-                    End Select
+                    If kinds(i) = "s"c Then Output.Write(UShort.MaxValue) Else Output.Write(CByte(0))
                     Continue For
                 End If
                 Select Case kinds(i)
@@ -376,14 +350,8 @@ Class Session
                     Case "f"c : Output.Write(CByte(8)) : Output.Write(Convert.ToDouble(value))
                     Case Else
                         Dim text = Encoding.Unicode.GetBytes(Convert.ToString(value, Globalization.CultureInfo.InvariantCulture))
-                        If kinds(i) = "s"c Then
-                            Output.Write(CUShort(text.Length))
-                        Else
-                            Output.Write(CULng(text.Length))
-                            If text.Length > 0 Then Output.Write(text.Length)
-                        End If
+                        Output.Write(CUShort(text.Length))
                         Output.Write(text)
-                        If kinds(i) = "m"c Then Output.Write(0)
                 End Select
             Next
         Next
