@@ -656,7 +656,7 @@ Module ModSPrint04
                 If IDX > 25 Then Exit Do
 
 
-                ruturnstr = ruturnstr & vbCrLf & RS("ContactPerson").Value & ": " & "分機:" & RS("Extension").Value & "電話: " & RS("Telephone").Value & "行動電話" & ": " & RS("CellPhone").Value
+                ruturnstr = ruturnstr & vbCrLf & RS("ContactPerson") & ": " & "分機:" & RS("Extension") & "電話: " & RS("Telephone") & "行動電話" & ": " & RS("CellPhone")
             Loop
             MsgBox(ruturnstr)
         Else

@@ -63,9 +63,11 @@ Public Class PartnerTests
 
     <Fact>
     Sub SupplierCard()
+        Insert("D042_Factory_Main", "FacID,EL112,ContactPerson,Extension,Telephone,CellPhone", "F1", "大同印刷", "吳小姐", "12", "02-9999", "0933")
         Dim texts = Shown(Sub() Showfactorydata("大同印刷"))
         Assert.Equal({"廠商編號 : F1" & vbCrLf & "廠商: 大同印刷" & vbCrLf & " 聯絡人: 陳先生" & vbCrLf & "電話: 02-1234" & vbCrLf &
-                      "行動電話: : 0912" & vbCrLf & "傳真: 02-5678" & vbCrLf & "地址: 台北市" & vbCrLf & "付款帳號:帳號1"}, texts)
+                      "行動電話: : 0912" & vbCrLf & "傳真: 02-5678" & vbCrLf & "地址: 台北市" & vbCrLf & "付款帳號:帳號1" & vbCrLf &
+                      "吳小姐: 分機:12電話: 02-9999行動電話: 0933"}, texts)
         Assert.Equal({"無此資料"}, Shown(Sub() Showfactorydata("無名廠")))
     End Sub
 
