@@ -57,7 +57,7 @@ Module ModSPrint04
             Return rs
         Catch ex As Exception
             MsgBox(ex.Message & vbCrLf & "語法:" & A)
-            Return Nothing
+            Return New DataTable().CreateDataReader()
         End Try
 
 
@@ -163,6 +163,7 @@ Module ModSPrint04
             Return RT
         Catch ex As Exception
             MsgBox(ex.Message)
+            If Not Conn Is Nothing Then Conn.close()
             Return ""
         End Try
 
@@ -1020,6 +1021,7 @@ ext:
 
 
                 RS.close()
+                Conn.close()
                 RS = SA000_設定連線(CompStr, Conn)
 
                 Do While RS.read
@@ -1153,7 +1155,7 @@ ext:
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
     Function 取得公司全銜(ByVal CompanyNo As String) As String
@@ -1347,7 +1349,7 @@ ext:
 
                 SSSSS = " (EL110 = '裱工' or EL110 = '裱工' or D042_Factory_Main.MountPaper=" & -1 & ") "
             ElseIf FX = "燙金" Or FX = "烫金" Then
-                SSSSS = "(EL110 = '燙金'  or EL110 = '烫金光') "
+                SSSSS = "(EL110 = '燙金'  or EL110 = '烫金') "
 
             ElseIf FX = "刀模" Or FX = "刀模" Then
                 SSSSS = "(EL110 = '刀模'  or EL110 = '刀模') "
@@ -1359,7 +1361,7 @@ ext:
                 SSSSS = " (EL110 = '用紙' or EL110 = 'Paper' or EL110 = '紙張' or EL110 = '紙廠' or EL110 = '用纸' or EL110 = 'Paper' or EL110 = '纸张' or EL110 = '纸厂') OR  (BusinessTerms LIKE  '%用紙%' or BusinessTerms LIKE  '%Paper%' or BusinessTerms LIKE  '%紙張%' or BusinessTerms LIKE   '%紙廠%' or BusinessTerms LIKE '%用纸%' or  BusinessTerms LIKE  '%纸张%' or BusinessTerms LIKE '%纸厂%') "
 
             ElseIf FX = "糊盒" Or FX = "貼糊" Or FX = "糊盒" Or FX = "贴糊" Then
-                SSSSS = " (EL110 = '軋盒' or EL110 = '軋型' or EL110 = '糊盒' or EL110 = '轧盒' or EL110 = '轧型' or EL110 = '糊盒' or D042_Factory_Main.Pest=" & -1 & ") "
+                SSSSS = " (EL110 = '糊盒' or EL110 = '貼糊' or EL110 = '贴糊' or D042_Factory_Main.Pest=" & -1 & ") "
 
 
 

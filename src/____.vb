@@ -216,7 +216,7 @@ Module 公用程序
     ''' </summary>
     Public Sub to字體加租(ByVal Lb As Label, ByVal f As Integer)
         Dim FontNa As String = Lb.Font.Name
-        Dim FontSize As Integer = 9
+        Dim FontSize As Single = Lb.Font.Size
         Dim fontSty As FontStyle
 
         Select Case f
@@ -303,10 +303,12 @@ Module 公用程序
         DB = True
         TM = ModSPrint04.SA000_設定連線(ckSql, DB)
         If TM.read = True Then
-            Return (True)
+            檢查發票是否存在 = True
         Else
-            Return (False)
+            檢查發票是否存在 = False
         End If
+        TM.close()
+        DB.close()
     End Function
     Public Function 取得預設公司別() As String
         Dim ckSql As String
@@ -379,7 +381,7 @@ Module 公用程序
         Dim A As String
         If FT = "" Then Exit Function
         FT = UCase(FT)
-        If Len(FT) < 8 Or Len(FT) > 10 Then
+        If Len(FT) <> 10 Then
             MsgBox("發票必須為 10 碼。")
             Return (False)
         End If
@@ -440,7 +442,7 @@ Module 公用程序
         Loop
         TM.close()
         DB.close()
-        Return (True)
+        Return (mb)
     End Function
 
     Public Function 取得資料表總筆數(ByVal Tablename As String) As Long
@@ -546,7 +548,7 @@ Module 公用程序
         End With
         DTable.close()
         AddTableD.close()
-        RT = True
+        RT = CK
         Return (RT)
     End Function
     Public Function 取得產品名稱(ByVal ProductNo As String) As String
@@ -603,10 +605,10 @@ Module 公用程序
         End If
         TdbD.CLOSE()
         DB.CLOSE()
-        Return (True)
+        Return (CK)
     End Function
     Public Function 英吋轉米(ByVal T As Double, ByVal DecimalLocal As Integer) As Double
-        Dim NO As Decimal = RoundA(T * 2.545 / 100, DecimalLocal, 0)
+        Dim NO As Decimal = RoundA(T * 2.54 / 100, DecimalLocal, 0)
         Return (System.Convert.ToDouble(NO))
     End Function
     Public Function 台寸轉米(ByVal T As Double, ByVal DecimalLocal As Integer) As Double
@@ -632,9 +634,9 @@ Module 公用程序
         Dim Y As Integer = CInt(Format(NoDate, "yyyy"))
         Dim M As Integer = CInt(Val(Format(NoDate, "MM")))
         Dim d As Integer = CInt(Val(Format(NoDate, "dd")))
-        If M + AddMount > 12 Then
-            Y += 1
-            M += AddMount - 12
+        If M + AddMount > 12 Or M + AddMount < 1 Then
+            Y += Math.Floor((M + AddMount - 1) / 12)
+            M = ((M + AddMount - 1) Mod 12 + 12) Mod 12 + 1
         Else
             M += AddMount
         End If
@@ -653,10 +655,10 @@ Module 公用程序
     End Function
 
     Public Function 英吋轉公分(ByVal T As Double, ByVal DecimalLocal As Integer) As Double
-        Return (RoundA(T * 2.545, DecimalLocal, 0))
+        Return (RoundA(T * 2.54, DecimalLocal, 0))
     End Function
     Public Function 米轉英吋(ByVal T As Double, ByVal DecimalLocal As Integer) As Double
-        Return (RoundA(T * 100 / 2.545, DecimalLocal, 0))
+        Return (RoundA(T * 100 / 2.54, DecimalLocal, 0))
     End Function
 
     Public Function 英吋轉台寸(ByVal T As Double, ByVal DecimalLocal As Integer) As Double
@@ -707,8 +709,10 @@ Module 公用程序
                         Return (英吋轉台寸(OriginalSize, DecimaPoint))
                     Case "米", "米"
                         Return (米轉台寸(OriginalSize, DecimaPoint))
-                    Case "cm", "公分"
+                    Case "cm", "公分", "CM", "Cm"
                         Return (公分轉台寸(OriginalSize, DecimaPoint))
+                    Case "mm", "公釐", "公厘", "MM"
+                        Return (公釐轉台寸(OriginalSize, DecimaPoint))
                 End Select
             Case "cm", "公分", "CM", "Cm"
                 Select Case OriginalUnit
@@ -718,15 +722,19 @@ Module 公用程序
                         Return (米轉公分(OriginalSize, DecimaPoint))
                     Case "台寸", "寸"
                         Return (台寸轉公分(OriginalSize, DecimaPoint))
+                    Case "mm", "公釐", "公厘", "MM"
+                        Return (RoundA(OriginalSize / 10, DecimaPoint, 0))
                 End Select
             Case "吋", "吋"
                 Select Case OriginalUnit
-                    Case "寸", "寸"
+                    Case "寸", "台寸"
                         Return (台寸轉英吋(OriginalSize, DecimaPoint))
                     Case "米", "米"
                         Return (米轉英吋(OriginalSize, DecimaPoint))
                     Case "cm", "公分", "CM", "Cm"
                         Return (公分轉英吋(OriginalSize, DecimaPoint))
+                    Case "mm", "公釐", "公厘", "MM"
+                        Return (公釐轉英吋(OriginalSize, DecimaPoint))
                 End Select
         End Select
     End Function

@@ -109,18 +109,18 @@ Module 資料庫操作
                     Return Fword & Format(Now(), "yyyyMM") & "0001"
                 Else
                     MaxFN = NoNull(R.Item("MAXno"))
-                    ' A usable maximum is exactly 12 characters: a two-letter prefix, yyyyMM and a
-                    ' four-digit sequence. Anything else starts the current month at 0001.
-                    If Strings.Left(MaxFN, 2) <> Fword Or
-                        Len(MaxFN) <> 12 Then
+                    ' A usable maximum is the prefix, yyyyMM and a four-digit sequence. Anything else
+                    ' starts the current month at 0001.
+                    If Strings.Left(MaxFN, Len(Fword)) <> Fword Or
+                        Len(MaxFN) <> Len(Fword) + 10 Then
                         NV = Format(Now(), "yyyyMM") & "0001"
-                    ElseIf Val(Mid(MaxFN, 3, 6)) < Val(Format(Now(), "yyyyMM")) Then
+                    ElseIf Val(Mid(MaxFN, Len(Fword) + 1, 6)) < Val(Format(Now(), "yyyyMM")) Then
                         NV = Format(Now(), "yyyyMM") & "0001"
                     Else
                         ' Keeps the ten digits after the prefix and adds one, so AB + yyyyMM0007
                         ' becomes AB + yyyyMM0008. After sequence 9999 the carry runs into the
                         ' month digits.
-                        NV = Val(Mid(MaxFN, 3, Len(MaxFN) - 2)) + 1
+                        NV = Val(Mid(MaxFN, Len(Fword) + 1, Len(MaxFN) - Len(Fword))) + 1
                     End If
                     Return Fword & NV
                 End If
@@ -136,8 +136,8 @@ Module 資料庫操作
                 Dim R As OleDb.OleDbDataReader = cmd_sTmpStr.ExecuteReader()
                 If R.Read Then
                     MaxFN = NoNull(R.Item("MAXno"))
-                    If Strings.Left(MaxFN, 2) <> Fword Or
-                    Len(MaxFN) <> 12 Then
+                    If Strings.Left(MaxFN, Len(Fword)) <> Fword Or
+                    Len(MaxFN) <> Len(Fword) + 10 Then
                         ' Here a mismatched value of 10 or more characters is incremented whole.
                         ' CDbl throws on non-numeric text, and nothing in this function catches
                         ' it.
@@ -146,10 +146,10 @@ Module 資料庫操作
                         Else
                             NV = CDbl(MaxFN) + 1
                         End If
-                    ElseIf Val(Mid(MaxFN, 3, 6)) < Val(Format(Now(), "yyyyMM")) Then
+                    ElseIf Val(Mid(MaxFN, Len(Fword) + 1, 6)) < Val(Format(Now(), "yyyyMM")) Then
                         NV = Format(Now(), "yyyyMM") & "0001"
                     Else
-                        NV = Val(Mid(MaxFN, 3, Len(MaxFN) - 2)) + 1
+                        NV = Val(Mid(MaxFN, Len(Fword) + 1, Len(MaxFN) - Len(Fword))) + 1
                     End If
                     Return Fword & NV
                 Else

@@ -24,7 +24,7 @@ Public Class DataAccessTests
         conn.Close()
         Dim rs As Object = 0
         Dim texts = Shown(Sub() rs = SA000_設定連線("SELECT Code FROM NoTable", conn))
-        Assert.Null(rs)
+        Assert.False(rs.Read())
         Assert.Contains("no such table: NoTable", Assert.Single(texts))
         Assert.EndsWith(vbCrLf & "語法:SELECT Code FROM NoTable", texts(0))
     End Sub

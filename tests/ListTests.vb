@@ -8,6 +8,8 @@ Public Class NumberTests
     <Fact>
     Sub NewNumberFollowsTheMonthAndItsPrefix()
         Dim month = Format(Now, "yyyyMM"), earlier = Format(Now.AddMonths(-1), "yyyyMM")
+        Insert("D004_Subpoena_Main", "SubpoenaNo", month & "0005")
+        Assert.Equal(month & "0006", 取得新編號("D004_Subpoena_Main", "SubpoenaNo", ""))
         Assert.Equal("PV" & month & "0001", 取得新編號("D004_Subpoena_Main", "SubpoenaNo", "PV"))
         Insert("D004_Subpoena_Main", "SubpoenaNo", "PV" & earlier & "0099")
         Assert.Equal("PV" & month & "0001", 取得新編號("D004_Subpoena_Main", "SubpoenaNo", "PV"))
@@ -56,9 +58,11 @@ Public Class PartnerTests
         Assert.True(取得客戶指定發票清單(combo, "甲客戶"))
         Assert.Equal({"分公司", "總公司"}, Items(combo).OrderBy(Function(i) i))
         Assert.False(取得客戶指定發票清單(combo, " "))
+        Assert.False(取得客戶指定發票清單(combo, "乙客戶"))
         Dim name = "", number = "", address = ""
         Assert.True(取得指定發票名稱("甲客戶", "分公司", name, number, address))
         Assert.Equal(("甲客戶台中分公司", "87654321", "台中市"), (name, number, address))
+        Assert.False(取得指定發票名稱("甲客戶", "門市", name, number, address))
     End Sub
 
     <Fact>
@@ -94,6 +98,9 @@ Public Class PartnerTests
         Assert.Empty(Items(combo))
         LoadFactoryNameToComboxa_new(combo, "")
         Assert.Equal(4, combo.Items.Count)
+        Insert("D042_Factory_Main", "FacID,EL112,EL110", "F5", "精美糊盒", "貼糊") : Insert("D042_Factory_Main", "FacID,EL112,EL110", "F6", "快刀軋盒", "軋盒")
+        LoadFactoryNameToComboxa_new(combo, "糊盒")
+        Assert.Equal({"精美糊盒"}, Items(combo))
     End Sub
 End Class
 
@@ -192,6 +199,9 @@ Public Class StaffTests
         載入欄位清單(combo, "工單明細", "類別")
         Assert.Equal({"刀模", "印刷"}, combo.Items.Cast(Of String))
         Assert.Equal(4L, 取得資料表總筆數("工單明細"))
+        Dim count = -1L
+        Assert.Single(Shown(Sub() count = 取得資料表總筆數("NoTable")))
+        Assert.Equal(0L, count)
     End Sub
 End Class
 
@@ -200,8 +210,16 @@ Public Class InvoiceTests
     Sub InvoicesBooksAndNumbers()
         Fresh("D014_SalesInvoice_Main", "D030_InvoiceBook")
         Insert("D014_SalesInvoice_Main", "InvoiceNo", "AB12345678")
-        Assert.True(檢查發票是否存在("AB12345678"))
-        Assert.False(檢查發票是否存在("AB00000000"))
+        Dim pooled = PwsSourceString
+        PwsSourceString &= ";Max Pool Size=1;Connect Timeout=2" ' a connection left open holds up the next call
+        Try
+            Assert.Empty(Shown(Sub()
+                                   Assert.True(檢查發票是否存在("AB12345678"))
+                                   Assert.False(檢查發票是否存在("AB00000000"))
+                               End Sub))
+        Finally
+            PwsSourceString = pooled
+        End Try
         For Each book In {("11301", 0), ("11302", 1), ("11303", -1), ("11304", 0)}
             Insert("D030_InvoiceBook", "InvoiceBookMonth,InClose", book.Item1, book.Item2)
         Next

@@ -17,7 +17,7 @@ Public Class WindowTests
         Dim label As New Label With {.Font = New Font(FontFamily.GenericSansSerif, 12)}
         to字體加租(label, 1)
         Assert.True(label.Font.Bold)
-        Assert.Equal(9.0F, label.Font.Size)
+        Assert.Equal(12.0F, label.Font.Size)
         to字體加租(label, 0)
         Assert.False(label.Font.Bold)
     End Sub
