@@ -51,15 +51,15 @@ Module CompanyFontSetBasold
                     .FontBold = True
 
                 End If
-                Dim ITR, str1 As String
+                Dim ITR, StrikeL1 As String
                 ITR = GetSystemSetting(Setion, "FontItalic", "0")
                 If (ITR = "False") Or (ITR = "0") Then
                     .FontItalic = False
                 Else
                     .FontItalic = True
                 End If
-                str1 = GetSystemSetting(Setion, "FontStrikethru", "0")
-                If (str1 = "False") Or (str1 = "0") Then
+                StrikeL1 = GetSystemSetting(Setion, "FontStrikethru", "0")
+                If (StrikeL1 = "False") Or (StrikeL1 = "0") Then
                     .FontStrikethru = False
                 Else
                     .FontStrikethru = True

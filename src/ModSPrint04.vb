@@ -638,7 +638,7 @@ Module ModSPrint04
     Sub Showfactorydata(ByRef Fn As String)
         If Fn.Trim = "" Then Exit Sub
         Dim RS, Conn As Object
-        Dim Selstr, ruturnstr As String
+        Dim Selstr, ReturnStr As String
         Dim IDX As Short
         IDX = 0
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
@@ -648,7 +648,7 @@ Module ModSPrint04
         Conn = True
         RS = SA000_設定連線(Selstr, Conn)
         If RS.read Then
-            ruturnstr = "廠商編號 : " & RS("FacID") & vbCrLf & "廠商: " & RS("el112") & vbCrLf & " 聯絡人: " & RS("ContactPerson") & vbCrLf & "電話: " & RS("el1113") & vbCrLf & "行動電話: " & ": " & RS("MobilePhone") & vbCrLf & "傳真: " & RS("el1114") & vbCrLf & "地址: " & RS("el1111") & vbCrLf & "付款帳號:" & NoNull(RS("EL1110"))
+            ReturnStr = "廠商編號 : " & RS("FacID") & vbCrLf & "廠商: " & RS("el112") & vbCrLf & " 聯絡人: " & RS("ContactPerson") & vbCrLf & "電話: " & RS("el1113") & vbCrLf & "行動電話: " & ": " & RS("MobilePhone") & vbCrLf & "傳真: " & RS("el1114") & vbCrLf & "地址: " & RS("el1111") & vbCrLf & "付款帳號:" & NoNull(RS("EL1110"))
             SA000_設定連線(Selstr, Conn)
             IDX = 0
 
@@ -657,9 +657,9 @@ Module ModSPrint04
                 If IDX > 25 Then Exit Do
 
 
-                ruturnstr = ruturnstr & vbCrLf & RS("ContactPerson") & ": " & "分機:" & RS("Extension") & "電話: " & RS("Telephone") & "行動電話" & ": " & RS("CellPhone")
+                ReturnStr = ReturnStr & vbCrLf & RS("ContactPerson") & ": " & "分機:" & RS("Extension") & "電話: " & RS("Telephone") & "行動電話" & ": " & RS("CellPhone")
             Loop
-            MsgBox(ruturnstr)
+            MsgBox(ReturnStr)
         Else
             MsgBox("無此資料")
         End If
@@ -928,22 +928,22 @@ ext:
 
             Combox.Items.Clear()
 
-            Dim SSSSS As String = ""
+            Dim TradeWhere As String = ""
 
 
-            Dim CompStr2 As String = ""
+            Dim StatusAnd As String = ""
 
-            Dim TTTT As String = ""
+            Dim StatusWhere As String = ""
 
             Select Case Val(GetSetting(My.Application.Info.AssemblyName, "WorkSeting", "NoShowFactoryList", 0))
                 Case 0  ' "顯示所有廠商"
 
-                    CompStr2 = ""
-                    TTTT = ""
+                    StatusAnd = ""
+                    StatusWhere = ""
 
                 Case 1  '不顯示已刪除之廠商
-                    CompStr2 = " And ( D042_Factory_Main.廠商狀況 = '現用廠商' OR D042_Factory_Main.廠商狀況 = '次常用廠商') "
-                    TTTT = " Where  ( D042_Factory_Main.廠商狀況 = '現用廠商' OR D042_Factory_Main.廠商狀況 = '次常用廠商') "
+                    StatusAnd = " And ( D042_Factory_Main.廠商狀況 = '現用廠商' OR D042_Factory_Main.廠商狀況 = '次常用廠商') "
+                    StatusWhere = " Where  ( D042_Factory_Main.廠商狀況 = '現用廠商' OR D042_Factory_Main.廠商狀況 = '次常用廠商') "
 
 
             End Select
@@ -955,55 +955,55 @@ ext:
             CompStr = ""
 
             If FactoryName = "all" Or FactoryName = "All" Or FactoryName = "" Then
-                CompStr = "Select D042_Factory_Main.FacID ,D042_Factory_Main.el112 From D042_Factory_Main " & TTTT & " Order by el112"
+                CompStr = "Select D042_Factory_Main.FacID ,D042_Factory_Main.el112 From D042_Factory_Main " & StatusWhere & " Order by el112"
             Else
 
                 FX = Trim(FactoryName)
 
                 If FX = "印前" Then
-                    SSSSS = "(EL110 = '印前' or EL110 = '設計' or EL110 = '製稿' or EL110 = '完稿' or EL110 = '攝影' or  EL110 = '分色' or EL110 = '製版')  OR ( BusinessTerms = '印前' or BusinessTerms  = '設計' or BusinessTerms  = '製稿' or  BusinessTerms  = '完稿' or BusinessTerms = '攝影' or BusinessTerms  = '分色' or BusinessTerms  = '製版' ) "
+                    TradeWhere = "(EL110 = '印前' or EL110 = '設計' or EL110 = '製稿' or EL110 = '完稿' or EL110 = '攝影' or  EL110 = '分色' or EL110 = '製版')  OR ( BusinessTerms = '印前' or BusinessTerms  = '設計' or BusinessTerms  = '製稿' or  BusinessTerms  = '完稿' or BusinessTerms = '攝影' or BusinessTerms  = '分色' or BusinessTerms  = '製版' ) "
 
                 ElseIf FX = "製版" Then
 
-                    SSSSS = " (EL110 = '製版' or BusinessTerms = '製版')   "
+                    TradeWhere = " (EL110 = '製版' or BusinessTerms = '製版')   "
 
                 ElseIf FX = "用紙" Or FX = "紙行" Or FX = "紙張" Or FX = "紙廠" Then
-                    SSSSS = " (EL110 = '用紙' or EL110 = '紙行' or EL110 = '紙張' or EL110 = '紙廠') or  (BusinessTerms = '用紙' or BusinessTerms = '紙行' or BusinessTerms = '紙張' or BusinessTerms = '紙廠' )"
+                    TradeWhere = " (EL110 = '用紙' or EL110 = '紙行' or EL110 = '紙張' or EL110 = '紙廠') or  (BusinessTerms = '用紙' or BusinessTerms = '紙行' or BusinessTerms = '紙張' or BusinessTerms = '紙廠' )"
 
                 ElseIf FX = "印刷" Then
-                    SSSSS = " (EL110 = '印刷' or BusinessTerms= '印刷' )   "
+                    TradeWhere = " (EL110 = '印刷' or BusinessTerms= '印刷' )   "
 
                 ElseIf FX = "上光" Then
-                    SSSSS = " (EL110 = '上光' or  BusinessTerms='上光')   "
+                    TradeWhere = " (EL110 = '上光' or  BusinessTerms='上光')   "
 
                 ElseIf FX = "刀模" Then
-                    SSSSS = " (EL110 = '刀模' or  BusinessTerms='刀模')   "
+                    TradeWhere = " (EL110 = '刀模' or  BusinessTerms='刀模')   "
 
 
                 ElseIf FX = "裱紙" Or FX = "對錶" Then
-                    SSSSS = " (EL110 = '裱紙' or EL110 = '對裱' or  BusinessTerms= '裱紙' or  BusinessTerms = '對裱')   "
+                    TradeWhere = " (EL110 = '裱紙' or EL110 = '對裱' or  BusinessTerms= '裱紙' or  BusinessTerms = '對裱')   "
 
                 ElseIf FX = "軋型" Or FX = "軋盒" Then
-                    SSSSS = " (EL110 = '軋盒' or EL110 = '軋型' or BusinessTerms='軋型' OR BusinessTerms='軋盒') "
+                    TradeWhere = " (EL110 = '軋盒' or EL110 = '軋型' or BusinessTerms='軋型' OR BusinessTerms='軋盒') "
 
                 ElseIf FX = "糊盒" Or FX = "貼糊" Then
-                    SSSSS = " (  EL110 = '糊盒' or  EL110 = '貼糊' OR BusinessTerms = '糊盒' or BusinessTerms = '貼糊' ) "
+                    TradeWhere = " (  EL110 = '糊盒' or  EL110 = '貼糊' OR BusinessTerms = '糊盒' or BusinessTerms = '貼糊' ) "
 
                 ElseIf FX = "裝訂" Or FX = "裝裁" Then
-                    SSSSS = " (EL110 = '裝訂' or EL110 = '裝裁'  OR BusinessTerms= '裝訂' or BusinessTerms= '裝裁'  ) "
+                    TradeWhere = " (EL110 = '裝訂' or EL110 = '裝裁'  OR BusinessTerms= '裝訂' or BusinessTerms= '裝裁'  ) "
 
                 ElseIf FX = "其他" Then
-                    SSSSS = " (EL110 = '其他' or  BusinessTerms = '其他' )   "
+                    TradeWhere = " (EL110 = '其他' or  BusinessTerms = '其他' )   "
 
                 ElseIf FX = "貨運" Then
-                    SSSSS = " (EL110 = '貨運' or  BusinessTerms='貨運')   "
+                    TradeWhere = " (EL110 = '貨運' or  BusinessTerms='貨運')   "
                 ElseIf FX = "網路合版" Then
-                    SSSSS = " (EL110 = '網路合版' or  EL110 = '印刷' or EL110 = '其他' or  EL110 = '裝裁') OR  ( BusinessTerms = '網路合版' or BusinessTerms = '印刷' or BusinessTerms = '其他' or  BusinessTerms = '裝裁')"
+                    TradeWhere = " (EL110 = '網路合版' or  EL110 = '印刷' or EL110 = '其他' or  EL110 = '裝裁') OR  ( BusinessTerms = '網路合版' or BusinessTerms = '印刷' or BusinessTerms = '其他' or  BusinessTerms = '裝裁')"
                 Else
-                    SSSSS = "(EL110 = '" & Replace(Trim(LTrim(FactoryName)), "'", "''") & "' or D042_Factory_Main.[" & Replace(FX, "]", "]]") & "]=" & 1 & ")"
+                    TradeWhere = "(EL110 = '" & Replace(Trim(LTrim(FactoryName)), "'", "''") & "' or D042_Factory_Main.[" & Replace(FX, "]", "]]") & "]=" & 1 & ")"
 
                 End If
-                CompStr = "Select  D042_Factory_Main.* From  D042_Factory_Main Where (" & SSSSS & ") " & CompStr2 & "    Order by el112"
+                CompStr = "Select  D042_Factory_Main.* From  D042_Factory_Main Where (" & TradeWhere & ") " & StatusAnd & "    Order by el112"
             End If
             RS = SA000_設定連線(CompStr, Conn)
 
@@ -1017,7 +1017,7 @@ ext:
                 Combox.BringToFront()
             Loop
             If h = 0 Then
-                CompStr = "Select D042_Factory_Main.FacID ,D042_Factory_Main.el112 From D042_Factory_Main " & TTTT & " Order by el112"
+                CompStr = "Select D042_Factory_Main.FacID ,D042_Factory_Main.el112 From D042_Factory_Main " & StatusWhere & " Order by el112"
 
 
                 RS.close()
@@ -1315,7 +1315,7 @@ ext:
     Sub LoadFactoryNameToComboxa_new(ByVal Combox As ComboBox, Optional ByVal FactoryName As String = "")
         Combox.Items.Clear()
         Dim CompStr As String
-        Dim SSSSS As String = ""
+        Dim TradeWhere As String = ""
         Dim add As String = ""
         Dim add1 As String = ""
         Dim add2 As String = ""
@@ -1328,58 +1328,58 @@ ext:
             Dim FX = Trim(FactoryName)
 
             If FX = "製稿" Or FX = "制稿" Then
-                SSSSS = "(EL110 = '製稿'  or EL110 = '制稿') "
+                TradeWhere = "(EL110 = '製稿'  or EL110 = '制稿') "
 
             ElseIf FX = "印前" Or FX = "印前" Then
-                SSSSS = "(EL110 = '印前' or EL110 = '設計' or EL110 = '製稿' or EL110 = '完稿' or EL110 = '攝影' or EL110 = '分色' or EL110 = '製版' or EL110 = '印前' or EL110 = '设计' or EL110 = '制稿' or EL110 = '完稿' or EL110 = '摄影' or EL110 = '分色' or EL110 = '制版' or D042_Factory_Main.BeforePrint=" & -1 & ") "
+                TradeWhere = "(EL110 = '印前' or EL110 = '設計' or EL110 = '製稿' or EL110 = '完稿' or EL110 = '攝影' or EL110 = '分色' or EL110 = '製版' or EL110 = '印前' or EL110 = '设计' or EL110 = '制稿' or EL110 = '完稿' or EL110 = '摄影' or EL110 = '分色' or EL110 = '制版' or D042_Factory_Main.BeforePrint=" & -1 & ") "
 
             ElseIf FX = "製版" Or FX = "制版" Then
-                SSSSS = "(EL110 = '製版'  or EL110 = '制版') "
+                TradeWhere = "(EL110 = '製版'  or EL110 = '制版') "
 
             ElseIf FX = "印刷" Or FX = "印刷" Then
-                SSSSS = "(EL110 = '印刷'  or EL110 = '印刷') "
+                TradeWhere = "(EL110 = '印刷'  or EL110 = '印刷') "
 
 
             ElseIf FX = "上光" Or FX = "上光" Then
-                SSSSS = "(EL110 = '上光'  or EL110 = '上光') "
+                TradeWhere = "(EL110 = '上光'  or EL110 = '上光') "
             ElseIf FX = "裱紙" Or FX = "對錶" Or FX = "裱纸" Or FX = "对表" Then
 
-                SSSSS = " (EL110 = '裱紙' or EL110 = '對裱' or EL110 = '裱纸' or EL110 = '对裱' or D042_Factory_Main.MountPaper=" & -1 & ") "
+                TradeWhere = " (EL110 = '裱紙' or EL110 = '對裱' or EL110 = '裱纸' or EL110 = '对裱' or D042_Factory_Main.MountPaper=" & -1 & ") "
             ElseIf FX = "裱工" Or FX = "裱工" Then
 
-                SSSSS = " (EL110 = '裱工' or EL110 = '裱工' or D042_Factory_Main.MountPaper=" & -1 & ") "
+                TradeWhere = " (EL110 = '裱工' or EL110 = '裱工' or D042_Factory_Main.MountPaper=" & -1 & ") "
             ElseIf FX = "燙金" Or FX = "烫金" Then
-                SSSSS = "(EL110 = '燙金'  or EL110 = '烫金') "
+                TradeWhere = "(EL110 = '燙金'  or EL110 = '烫金') "
 
             ElseIf FX = "刀模" Or FX = "刀模" Then
-                SSSSS = "(EL110 = '刀模'  or EL110 = '刀模') "
+                TradeWhere = "(EL110 = '刀模'  or EL110 = '刀模') "
 
             ElseIf FX = "軋型" Or FX = "軋盒" Or FX = "轧型" Or FX = "轧盒" Then
-                SSSSS = " (EL110 = '軋盒' or EL110 = '軋型' or EL110 = '轧盒' or EL110 = '轧型' or D042_Factory_Main.Cutting=" & -1 & ") "
+                TradeWhere = " (EL110 = '軋盒' or EL110 = '軋型' or EL110 = '轧盒' or EL110 = '轧型' or D042_Factory_Main.Cutting=" & -1 & ") "
 
             ElseIf FX = "用紙" Or FX = "紙行" Or FX = "紙張" Or FX = "紙廠" Or FX = "用紙" Or FX = "紙行" Or FX = "紙張" Or FX = "紙廠" Then
-                SSSSS = " (EL110 = '用紙' or EL110 = 'Paper' or EL110 = '紙張' or EL110 = '紙廠' or EL110 = '用纸' or EL110 = 'Paper' or EL110 = '纸张' or EL110 = '纸厂') OR  (BusinessTerms LIKE  '%用紙%' or BusinessTerms LIKE  '%Paper%' or BusinessTerms LIKE  '%紙張%' or BusinessTerms LIKE   '%紙廠%' or BusinessTerms LIKE '%用纸%' or  BusinessTerms LIKE  '%纸张%' or BusinessTerms LIKE '%纸厂%') "
+                TradeWhere = " (EL110 = '用紙' or EL110 = 'Paper' or EL110 = '紙張' or EL110 = '紙廠' or EL110 = '用纸' or EL110 = 'Paper' or EL110 = '纸张' or EL110 = '纸厂') OR  (BusinessTerms LIKE  '%用紙%' or BusinessTerms LIKE  '%Paper%' or BusinessTerms LIKE  '%紙張%' or BusinessTerms LIKE   '%紙廠%' or BusinessTerms LIKE '%用纸%' or  BusinessTerms LIKE  '%纸张%' or BusinessTerms LIKE '%纸厂%') "
 
             ElseIf FX = "糊盒" Or FX = "貼糊" Or FX = "糊盒" Or FX = "贴糊" Then
-                SSSSS = " (EL110 = '糊盒' or EL110 = '貼糊' or EL110 = '贴糊' or D042_Factory_Main.Pest=" & -1 & ") "
+                TradeWhere = " (EL110 = '糊盒' or EL110 = '貼糊' or EL110 = '贴糊' or D042_Factory_Main.Pest=" & -1 & ") "
 
 
 
             ElseIf FX = "裝訂" Or FX = "裝裁" Or FX = "装订" Or FX = "装裁" Then
-                SSSSS = " (EL110 = '裝訂' or EL110 = '裝裁' or  EL110 = '装订' or EL110 = '装裁' or D042_Factory_Main.binding=" & -1 & ") "
+                TradeWhere = " (EL110 = '裝訂' or EL110 = '裝裁' or  EL110 = '装订' or EL110 = '装裁' or D042_Factory_Main.binding=" & -1 & ") "
 
             ElseIf FX = "其他" Or FX = "其他" Then
-                SSSSS = "(EL110 = '其他'  or EL110 = '其他') "
+                TradeWhere = "(EL110 = '其他'  or EL110 = '其他') "
 
             ElseIf FX = "貨運" Or FX = "货运" Then
-                SSSSS = "(EL110 = '貨運'  or EL110 = '货运') "
+                TradeWhere = "(EL110 = '貨運'  or EL110 = '货运') "
             Else
-                SSSSS = "(EL110 = '" & Replace(Trim(LTrim(FactoryName)), "'", "''") & "')"
+                TradeWhere = "(EL110 = '" & Replace(Trim(LTrim(FactoryName)), "'", "''") & "')"
 
 
             End If
 
-            CompStr = "Select EL112  From D042_Factory_Main Where (" & SSSSS & ") " & add1 & "  Order by el112"
+            CompStr = "Select EL112  From D042_Factory_Main Where (" & TradeWhere & ") " & add1 & "  Order by el112"
 
 
         End If
@@ -1392,17 +1392,17 @@ ext:
                 Using scn = New SqlConnection(PwsSourceString)
                     scn.Open()
 
-                    Dim dr = New SqlCommand(CompStr, scn)
-                    dr.ExecuteNonQuery()
-                    Dim Two = dr.ExecuteReader()
+                    Dim SqlCommand = New SqlCommand(CompStr, scn)
+                    SqlCommand.ExecuteNonQuery()
+                    Dim dr = SqlCommand.ExecuteReader()
 
-                    Do While Two.Read
+                    Do While dr.Read
 
-                        If NoNull(Two("EL112")) <> "" Then Combox.Items.Add(NoNull(Two("EL112")))
+                        If NoNull(dr("EL112")) <> "" Then Combox.Items.Add(NoNull(dr("EL112")))
                     Loop
 
                     scn.Close()
-                    Two = Nothing
+                    dr = Nothing
                 End Using
             Else
                 Dim aOleDbConnectionStringBuilder As New OleDbConnectionStringBuilder()
@@ -1414,17 +1414,17 @@ ext:
                 Using scn = New OleDbConnection(aOleDbConnectionStringBuilder.ConnectionString)
                     scn.Open()
 
-                    Dim dr = New OleDbCommand(CompStr, scn)
-                    dr.ExecuteNonQuery()
-                    Dim Two = dr.ExecuteReader()
+                    Dim SqlCommand = New OleDbCommand(CompStr, scn)
+                    SqlCommand.ExecuteNonQuery()
+                    Dim dr = SqlCommand.ExecuteReader()
 
-                    Do While Two.Read
+                    Do While dr.Read
 
-                        If NoNull(Two("EL112")) <> "" Then Combox.Items.Add(NoNull(Two("EL112")))
+                        If NoNull(dr("EL112")) <> "" Then Combox.Items.Add(NoNull(dr("EL112")))
                     Loop
 
                     scn.Close()
-                    Two = Nothing
+                    dr = Nothing
                 End Using
             End If
 

@@ -506,13 +506,13 @@ Module 會計程序
            " GROUP BY   T1.Borrow"
 
       G_rs = 0
-      貸方結算 = Get借方金額合計(S1)
-      借方結算 = Get貸方金額合計(S2)
+      借方結算 = Get借方金額合計(S1)
+      貸方結算 = Get貸方金額合計(S2)
       ' No opening or transferred balance is added, so this is movement within StartDate..EndDate
       ' only. An Sd other than 借, 貸 or 贷 returns 0.
       Select Case Sd
-         Case "貸", "贷" : 損益科目合計 = (借方結算 - 貸方結算)
-         Case "借", "借" : 損益科目合計 = (貸方結算 - 借方結算)
+         Case "貸", "贷" : 損益科目合計 = (貸方結算 - 借方結算)
+         Case "借", "借" : 損益科目合計 = (借方結算 - 貸方結算)
       End Select
       G_rs = 0
    End Function

@@ -8,9 +8,9 @@ Module 資料庫操作
             If SqlVerFlag = True Then
                 Using MC As New SqlClient.SqlConnection(PwsSourceString)
                     MC.Open()
-                    Dim cmd_sTmpStr As New SqlClient.SqlCommand(ST, MC)
-                    cmd_sTmpStr.ExecuteNonQuery()
-                    Dim R As SqlClient.SqlDataReader = cmd_sTmpStr.ExecuteReader()
+                    Dim cmd As New SqlClient.SqlCommand(ST, MC)
+                    cmd.ExecuteNonQuery()
+                    Dim R As SqlClient.SqlDataReader = cmd.ExecuteReader()
                     If R.Read Then
                         Return NoNull(R!ID)
                     Else
@@ -18,16 +18,16 @@ Module 資料庫操作
                     End If
                 End Using
             Else
-                Dim Joblb As New OleDb.OleDbConnectionStringBuilder
-                Joblb.Provider = "Microsoft.Jet.OLEDB.4.0"
+                Dim OleDbSB As New OleDb.OleDbConnectionStringBuilder
+                OleDbSB.Provider = "Microsoft.Jet.OLEDB.4.0"
                 ' In Access mode PwsSourceString is the database file path, not a full connection
                 ' string.
-                Joblb.DataSource = PwsSourceString
-                Using MJ As New OleDb.OleDbConnection(Joblb.ConnectionString)
+                OleDbSB.DataSource = PwsSourceString
+                Using MJ As New OleDb.OleDbConnection(OleDbSB.ConnectionString)
                     MJ.Open()
-                    Dim cmd_sTmpStr As New OleDb.OleDbCommand(ST, MJ)
-                    cmd_sTmpStr.ExecuteNonQuery()
-                    Dim R = cmd_sTmpStr.ExecuteReader()
+                    Dim cmd As New OleDb.OleDbCommand(ST, MJ)
+                    cmd.ExecuteNonQuery()
+                    Dim R = cmd.ExecuteReader()
                     If R.Read Then
                         Return NoNull(R!ID)
                     Else
@@ -49,8 +49,8 @@ Module 資料庫操作
     'Sql資料交易函式
     Public Function Sql2CommandFun交易(ST As String, ByRef Conn As SqlClient.SqlConnection, ByRef Transaction As Object) As Boolean
         Try
-            Dim cmd_sTmpStr As New SqlClient.SqlCommand()
-            With cmd_sTmpStr
+            Dim cmd As New SqlClient.SqlCommand()
+            With cmd
                 .Connection = Conn
                 .CommandType = CommandType.Text
                 .CommandText = ST
@@ -71,8 +71,8 @@ Module 資料庫操作
     'Access資料交易函式
     Public Function JetCommandFun交易(ST As String, ByRef Conn As OleDb.OleDbConnection, ByRef Transaction As Object) As Boolean
         Try
-            Dim cmd_sTmpStr As New OleDb.OleDbCommand
-            With cmd_sTmpStr
+            Dim cmd As New OleDb.OleDbCommand
+            With cmd
                 .Connection = Conn
                 .CommandType = CommandType.Text
                 .Transaction = Transaction
@@ -101,9 +101,9 @@ Module 資料庫操作
         If SqlVerFlag = True Then
             Using sc As New SqlClient.SqlConnection(PwsSourceString)
                 sc.Open()
-                Dim cmd_sTmpStr As New SqlClient.SqlCommand(SqlST, sc)
-                cmd_sTmpStr.ExecuteNonQuery()
-                Dim R = cmd_sTmpStr.ExecuteReader()
+                Dim cmd As New SqlClient.SqlCommand(SqlST, sc)
+                cmd.ExecuteNonQuery()
+                Dim R = cmd.ExecuteReader()
                 R.Read()
                 If R Is Nothing Then
                     Return Fword & Format(Now(), "yyyyMM") & "0001"
@@ -126,14 +126,14 @@ Module 資料庫操作
                 End If
             End Using
         Else
-            Dim Joblb As New OleDb.OleDbConnectionStringBuilder
-            Joblb.Provider = "Microsoft.Jet.OLEDB.4.0"
-            Joblb.DataSource = PwsSourceString
-            Using sj As New OleDb.OleDbConnection(Joblb.ConnectionString)
+            Dim OleDbSB As New OleDb.OleDbConnectionStringBuilder
+            OleDbSB.Provider = "Microsoft.Jet.OLEDB.4.0"
+            OleDbSB.DataSource = PwsSourceString
+            Using sj As New OleDb.OleDbConnection(OleDbSB.ConnectionString)
                 sj.Open()
-                Dim cmd_sTmpStr = New OleDb.OleDbCommand(SqlST, sj)
-                cmd_sTmpStr.ExecuteNonQuery()
-                Dim R As OleDb.OleDbDataReader = cmd_sTmpStr.ExecuteReader()
+                Dim cmd = New OleDb.OleDbCommand(SqlST, sj)
+                cmd.ExecuteNonQuery()
+                Dim R As OleDb.OleDbDataReader = cmd.ExecuteReader()
                 If R.Read Then
                     MaxFN = NoNull(R.Item("MAXno"))
                     If Strings.Left(MaxFN, Len(Fword)) <> Fword Or
