@@ -64,17 +64,17 @@ Module CompanyFontSetBasold
                 Else
                     .FontStrikethru = True
                 End If
-                .FontStyle = 0
+                .FontStyle = FontStyle.Regular
                 If .FontBold = True Then
-                    ' Adds up the System.Drawing.FontStyle values Bold 1, Italic 2 and Strikeout 8
-                    ' from 0, so a second read gives the same style; bold plus italic gives 3.
-                    .FontStyle = .FontStyle + 1
+                    ' Adds up the FontStyle values from Regular, so a second read gives the same
+                    ' style; bold plus italic gives 3.
+                    .FontStyle = .FontStyle + FontStyle.Bold
                 End If
                 If .FontItalic = True Then
-                    .FontStyle = .FontStyle + 2
+                    .FontStyle = .FontStyle + FontStyle.Italic
                 End If
                 If .FontStrikethru = True Then
-                    .FontStyle = .FontStyle + 8
+                    .FontStyle = .FontStyle + FontStyle.Strikeout
                 End If
             End With
             ' Stores the result back into the CompanyFontSetBas field named by F.

@@ -846,7 +846,7 @@ ext:
                 Application.DoEvents()
             Next i
 
-            C = 2 : C = 1
+            C = 1
             For RowNo = 0 To objRst.Rows.Count - 1
 
                 R = 0
@@ -1000,7 +1000,7 @@ ext:
                 ElseIf FX = "網路合版" Then
                     TradeWhere = " (EL110 = '網路合版' or  EL110 = '印刷' or EL110 = '其他' or  EL110 = '裝裁') OR  ( BusinessTerms = '網路合版' or BusinessTerms = '印刷' or BusinessTerms = '其他' or  BusinessTerms = '裝裁')"
                 Else
-                    TradeWhere = "(EL110 = '" & Replace(Trim(LTrim(FactoryName)), "'", "''") & "' or D042_Factory_Main.[" & Replace(FX, "]", "]]") & "]=" & 1 & ")"
+                    TradeWhere = "(EL110 = '" & Replace(Trim(LTrim(FactoryName)), "'", "''") & "' or D042_Factory_Main.[" & Replace(FX, "]", "]]") & "]=1)"
 
                 End If
                 CompStr = "Select  D042_Factory_Main.* From  D042_Factory_Main Where (" & TradeWhere & ") " & StatusAnd & "    Order by el112"
@@ -1331,7 +1331,7 @@ ext:
                 TradeWhere = "(EL110 = '製稿'  or EL110 = '制稿') "
 
             ElseIf FX = "印前" Or FX = "印前" Then
-                TradeWhere = "(EL110 = '印前' or EL110 = '設計' or EL110 = '製稿' or EL110 = '完稿' or EL110 = '攝影' or EL110 = '分色' or EL110 = '製版' or EL110 = '印前' or EL110 = '设计' or EL110 = '制稿' or EL110 = '完稿' or EL110 = '摄影' or EL110 = '分色' or EL110 = '制版' or D042_Factory_Main.BeforePrint=" & -1 & ") "
+                TradeWhere = "(EL110 = '印前' or EL110 = '設計' or EL110 = '製稿' or EL110 = '完稿' or EL110 = '攝影' or EL110 = '分色' or EL110 = '製版' or EL110 = '印前' or EL110 = '设计' or EL110 = '制稿' or EL110 = '完稿' or EL110 = '摄影' or EL110 = '分色' or EL110 = '制版' or D042_Factory_Main.BeforePrint=-1) "
 
             ElseIf FX = "製版" Or FX = "制版" Then
                 TradeWhere = "(EL110 = '製版'  or EL110 = '制版') "
@@ -1344,10 +1344,10 @@ ext:
                 TradeWhere = "(EL110 = '上光'  or EL110 = '上光') "
             ElseIf FX = "裱紙" Or FX = "對錶" Or FX = "裱纸" Or FX = "对表" Then
 
-                TradeWhere = " (EL110 = '裱紙' or EL110 = '對裱' or EL110 = '裱纸' or EL110 = '对裱' or D042_Factory_Main.MountPaper=" & -1 & ") "
+                TradeWhere = " (EL110 = '裱紙' or EL110 = '對裱' or EL110 = '裱纸' or EL110 = '对裱' or D042_Factory_Main.MountPaper=-1) "
             ElseIf FX = "裱工" Or FX = "裱工" Then
 
-                TradeWhere = " (EL110 = '裱工' or EL110 = '裱工' or D042_Factory_Main.MountPaper=" & -1 & ") "
+                TradeWhere = " (EL110 = '裱工' or EL110 = '裱工' or D042_Factory_Main.MountPaper=-1) "
             ElseIf FX = "燙金" Or FX = "烫金" Then
                 TradeWhere = "(EL110 = '燙金'  or EL110 = '烫金') "
 
@@ -1355,18 +1355,18 @@ ext:
                 TradeWhere = "(EL110 = '刀模'  or EL110 = '刀模') "
 
             ElseIf FX = "軋型" Or FX = "軋盒" Or FX = "轧型" Or FX = "轧盒" Then
-                TradeWhere = " (EL110 = '軋盒' or EL110 = '軋型' or EL110 = '轧盒' or EL110 = '轧型' or D042_Factory_Main.Cutting=" & -1 & ") "
+                TradeWhere = " (EL110 = '軋盒' or EL110 = '軋型' or EL110 = '轧盒' or EL110 = '轧型' or D042_Factory_Main.Cutting=-1) "
 
             ElseIf FX = "用紙" Or FX = "紙行" Or FX = "紙張" Or FX = "紙廠" Or FX = "用紙" Or FX = "紙行" Or FX = "紙張" Or FX = "紙廠" Then
                 TradeWhere = " (EL110 = '用紙' or EL110 = 'Paper' or EL110 = '紙張' or EL110 = '紙廠' or EL110 = '用纸' or EL110 = 'Paper' or EL110 = '纸张' or EL110 = '纸厂') OR  (BusinessTerms LIKE  '%用紙%' or BusinessTerms LIKE  '%Paper%' or BusinessTerms LIKE  '%紙張%' or BusinessTerms LIKE   '%紙廠%' or BusinessTerms LIKE '%用纸%' or  BusinessTerms LIKE  '%纸张%' or BusinessTerms LIKE '%纸厂%') "
 
             ElseIf FX = "糊盒" Or FX = "貼糊" Or FX = "糊盒" Or FX = "贴糊" Then
-                TradeWhere = " (EL110 = '糊盒' or EL110 = '貼糊' or EL110 = '贴糊' or D042_Factory_Main.Pest=" & -1 & ") "
+                TradeWhere = " (EL110 = '糊盒' or EL110 = '貼糊' or EL110 = '贴糊' or D042_Factory_Main.Pest=-1) "
 
 
 
             ElseIf FX = "裝訂" Or FX = "裝裁" Or FX = "装订" Or FX = "装裁" Then
-                TradeWhere = " (EL110 = '裝訂' or EL110 = '裝裁' or  EL110 = '装订' or EL110 = '装裁' or D042_Factory_Main.binding=" & -1 & ") "
+                TradeWhere = " (EL110 = '裝訂' or EL110 = '裝裁' or  EL110 = '装订' or EL110 = '装裁' or D042_Factory_Main.binding=-1) "
 
             ElseIf FX = "其他" Or FX = "其他" Then
                 TradeWhere = "(EL110 = '其他'  or EL110 = '其他') "

@@ -416,12 +416,10 @@ Module 公用程序
         Return (EVer)
     End Function
     Public Function 公分轉米(ByVal T As Double, ByVal DecimalLocal As Integer) As Double
-        Dim NO As Decimal = RoundA(T / 100, DecimalLocal, 0)
-        Return (System.Convert.ToDouble(NO))
+        Return (RoundA(T / 100, DecimalLocal, 0))
     End Function
     Public Function 公釐轉米(ByVal T As Double, ByVal DecimalLocal As Integer) As Double
-        Dim NO As Decimal = RoundA(T / 1000, DecimalLocal, 0)
-        Return (System.Convert.ToDouble(NO))
+        Return (RoundA(T / 1000, DecimalLocal, 0))
     End Function
     ''' <summary>
     ''' 讀入未開畢發票簿清單
@@ -525,7 +523,6 @@ Module 公用程序
     End Function
 
     Public Function 取得客戶指定發票清單(ByVal Combo As ComboBox, ByVal CustomerName As String) As Boolean
-        Dim RT As Boolean = False
         If CustomerName.Trim = "" Then Exit Function
 
         Dim DTable As Object = Nothing
@@ -548,8 +545,7 @@ Module 公用程序
         End With
         DTable.close()
         AddTableD.close()
-        RT = CK
-        Return (RT)
+        Return (CK)
     End Function
     Public Function 取得產品名稱(ByVal ProductNo As String) As String
         Dim DTable As Object = Nothing
@@ -608,12 +604,10 @@ Module 公用程序
         Return (CK)
     End Function
     Public Function 英吋轉米(ByVal T As Double, ByVal DecimalLocal As Integer) As Double
-        Dim NO As Decimal = RoundA(T * 2.54 / 100, DecimalLocal, 0)
-        Return (System.Convert.ToDouble(NO))
+        Return (RoundA(T * 2.54 / 100, DecimalLocal, 0))
     End Function
     Public Function 台寸轉米(ByVal T As Double, ByVal DecimalLocal As Integer) As Double
-        Dim NO As Decimal = RoundA(T * 3.0303 / 100, DecimalLocal, 0)
-        Return (System.Convert.ToDouble(NO))
+        Return (RoundA(T * 3.0303 / 100, DecimalLocal, 0))
     End Function
     Public Function 台寸轉公分(ByVal T As Double, ByVal DecimalLocal As Integer) As Double
         Return (RoundA(T * 3.0303, DecimalLocal, 0))
@@ -786,8 +780,7 @@ Module 公用程序
     Public Sub 工具提示樣式(ByVal ToolTips As ToolTip)
         With ToolTips
             .IsBalloon = True
-            .BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(233, Byte), Integer), CType(CType(233, Byte), Integer), _
-            CType(CType(182, Byte), Integer))
+            .BackColor = System.Drawing.Color.FromArgb(255, 233, 233, 182)
             .ForeColor = System.Drawing.Color.Blue
             .ToolTipIcon = ToolTipIcon.Info
             .UseAnimation = True

@@ -798,7 +798,6 @@ Module 會計程序
           Num6 As Decimal = 0, _
           Num7 As Decimal = 0, _
           Num8 As Decimal = 0
-      Dim ST As Decimal = 0
       ' AccNoStr fills the FindCompanyNo parameter and becomes the company filter. CompanyNo only
       ' decides whether that filter is applied. Td 0 limits every total to non-control accounts.
       Num4 = 損益科目合計(0, "貸", "4", STdate, EnDate, FindYear, AccNoStr, _
@@ -824,9 +823,7 @@ Module 會計程序
       ' Net profit for the period is Num4 - Num5 - Num6 + Num7 + Num8. Prefixes 4, 7 and 8 count
       ' as income and 5 and 6 as cost. Each term nets the credit-side call against the debit-side
       ' call, so 900 of income and 50 on a debit-natured account under 4 give Num4 = 850.
-      ST = Num4 - Num5 - Num6 + Num7 + Num8
-
-      本期損益計算 = ST
+      本期損益計算 = Num4 - Num5 - Num6 + Num7 + Num8
 
    End Function
 
@@ -1070,10 +1067,9 @@ Module 會計程序
    ''' Only single digits 0–9 have a formal numeral. Any other value returns "??".
    ''' </summary>
    Public Function 金額大寫單字(ByVal FT As Long) As String
-      Dim E1 As Long = FT
-      Select Case E1
+      Select Case FT
          Case 0 To 9
-            Select Case E1
+            Select Case FT
                Case 0 : 金額大寫單字 = "零"
                Case 1 : 金額大寫單字 = "壹"
                Case 2 : 金額大寫單字 = "貳"
